@@ -1,0 +1,16 @@
+LM=3
+1.5 2
+4 6.25
+8 1
+IMAGE=a.jpg
+ID=7
+VARIABLES=AGE=12,Body Length=5.5
+SCALE=0.01
+LM=3
+2 3
+5 7
+9 2.5
+IMAGE=b.jpg
+ID=9
+VARIABLES=AGE=14,Body Length=6
+SCALE=0.01
