@@ -59,6 +59,7 @@ Public Class Form1
                     Exit Do
                 End If
             Loop
+            s1.Close()
             ' Each pass opens a new reader because the earlier one stopped partway through the
             ' file.
             s2 = New StreamReader(path)
@@ -72,6 +73,7 @@ Public Class Form1
                     nbImages = nbImages + 1
                 End If
             Loop
+            s2.Close()
             s3 = New StreamReader(path)
             Do Until s3.EndOfStream
                 ligne = s3.ReadLine()
@@ -82,6 +84,7 @@ Public Class Form1
                     Exit Do
                 End If
             Loop
+            s3.Close()
 
 
 
@@ -125,6 +128,7 @@ Public Class Form1
 
                 End If
             Loop
+            s4.Close()
 
             index = 0
             Dim strID As String
@@ -154,6 +158,7 @@ Public Class Form1
                     End If
                 End If
             Loop
+            s5.Close()
             ' One non-numeric ID switches every image to a running code 0, 1, 2 in file order,
             ' overwriting the numeric codes.
             If IdTexte = True Then 'pour donner un identifiant à chaque point 
@@ -170,6 +175,7 @@ Public Class Form1
                         iid = iid + 1
                     End If
                 Loop
+                s7.Close()
             End If
 
             ' pour remplir la dernière colonne
@@ -192,6 +198,7 @@ Public Class Form1
                         Next
                     End If
                 Loop
+                s8.Close()
             End If
 
             Dim i5 As Long = 0
@@ -214,6 +221,7 @@ Public Class Form1
                     Next
                 End If
             Loop
+            s6.Close()
 
 
             Dim tabstr(nbEntities) As String
@@ -358,7 +366,7 @@ Public Class Form1
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         OpenFileDialog1.Filter = "Fichiers SHP(*.shp)|*.shp"
-        OpenFileDialog1.Title = "Exporter un Fichier SHP"
+        SaveFileDialog1.Title = "Exporter un Fichier SHP"
 
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim path As String = SaveFileDialog1.FileName
@@ -366,10 +374,11 @@ Public Class Form1
             Dim pathlink As String = path & "_link.shp"
             path = path & ".shp"
 
-            importTPS.SaveAs(path, Nothing)
-            shplink.SaveAs(pathlink, Nothing)
-
-            MsgBox("Exportation terminée")
+            If importTPS.SaveAs(path, Nothing) And shplink.SaveAs(pathlink, Nothing) Then
+                MsgBox("Exportation terminée")
+            Else
+                MsgBox("L'exportation a échoué")
+            End If
         End If
     End Sub
 
@@ -386,13 +395,14 @@ Public Class Form1
 
             While Not s1.EndOfStream
                 ligne = s1.ReadLine()
-                ' Lines starting with a double or single quote are comments. The first other line
-                ' is the header: token 2 is the dimension count and token 1 is the number of
-                ' links.
-                If ligne.Substring(0, 1) <> """" And ligne.Substring(0, 1) <> "'" Then
+                ' Empty lines and lines starting with a double or single quote are skipped. The
+                ' first other line is the header: token 2 is the dimension count and token 1 is the
+                ' number of links.
+                If ligne <> "" AndAlso ligne.Substring(0, 1) <> """" AndAlso ligne.Substring(0, 1) <> "'" Then
                     Dim str As String() = ligne.Split(" ")
                     If str(2) = 3 Then
                         MsgBox("Le programme ne traite pas les données en 3D")
+                        s1.Close()
                         Exit Sub
                     End If
 
@@ -401,6 +411,7 @@ Public Class Form1
                     Exit While
                 End If
             End While
+            s1.Close()
 
             ' Index 0 holds the header line, so the links are read from index 1 to nbrel.
             Dim tabstr3(nbrel) As String
@@ -409,11 +420,12 @@ Public Class Form1
 
             While Not s2.EndOfStream
                 ligne = s2.ReadLine()
-                If ligne.Substring(0, 1) <> """" And ligne.Substring(0, 1) <> "'" Then ' Ignore les lignes commençant par un guillemets
+                If ligne <> "" AndAlso ligne.Substring(0, 1) <> """" AndAlso ligne.Substring(0, 1) <> "'" Then ' Ignore les lignes commençant par un guillemets
                     tabstr3(ii) = ligne
                     ii = ii + 1
                 End If
             End While
+            s2.Close()
 
 
             shplink.CreateNew("", ShpfileType.SHP_POLYLINE)

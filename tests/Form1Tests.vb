@@ -99,6 +99,14 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub OpenNtsSkipsEmptyLines()
+        ClickAndAnswer(form.Button1, Data("sample.tps"))
+        ClickAndAnswer(form.Button7, ChangedCopy("sample.nts", vbLf & "1 2", vbLf & vbLf & "1 2"), Nothing)
+        Assert.Equal(2, shplink.NumShapes)
+        Assert.Equal({New Coordinate(8, 1), New Coordinate(1.5, 2)}, shplink.Shapes(1).Points)
+    End Sub
+
+    <Fact>
     Public Sub OpenNtsIn3DShowsMessageAndAddsNoLinks()
         ClickAndAnswer(form.Button1, Data("sample.tps"))
         ClickAndAnswer(form.Button7, ChangedCopy("sample.nts", "1 2 2 0", "1 2 3 0"), Nothing)
