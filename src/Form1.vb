@@ -214,8 +214,7 @@ Public Class Form1
                     ' "name=value" form, and is trimmed when written.
                     For i2 = 0 To nbpoints - 1
                         For i6 As Integer = 0 To tabVar.Length - 1
-                            Dim value As String = tabVar(i6)
-                            tabVarValue(i5, i6) = value
+                            tabVarValue(i5, i6) = tabVar(i6)
                         Next
                         i5 = i5 + 1
                     Next
@@ -244,11 +243,6 @@ Public Class Form1
 
             If VarTab = True Then ' si le tableau variable existe pour le fichier choisi
                 For k = 0 To tabVar.Length - 1
-                    Dim fieldval As MapWinGIS.IField
-                    fieldval = New MapWinGIS.Field
-
-                    fieldval.Type = FieldType.STRING_FIELD
-
                     ' The field name is the text before the first "=", with spaces turned into
                     ' underscores and cut to the 10-character DBF name limit, e.g. "Body Length=5"
                     ' gives "Body_Lengt".
@@ -303,23 +297,20 @@ Public Class Form1
 
 
             Dim dr As System.Data.DataRow
-            Dim sf As MapWinGIS.Shapefile
             tb = New System.Data.DataTable
 
             'Defining the datatable column structure For the first column of the datagridview
-            sf = New MapWinGIS.Shapefile
-            sf = importTPS
             ' The grid is a one-time copy of the layer's fields and cells and does not follow
             ' later edits to the layer.
-            For iField As Integer = 0 To sf.NumFields - 1
-                tb.Columns.Add(sf.Field(iField).Name)
+            For iField As Integer = 0 To importTPS.NumFields - 1
+                tb.Columns.Add(importTPS.Field(iField).Name)
             Next iField
 
             'Filling the data grid view with the rows of first shapefile details
-            For iShape As Integer = 0 To sf.NumShapes - 1
-                dr = DirectCast(tb.NewRow(), DataRow)
-                For iField As Integer = 0 To sf.NumFields - 1
-                    dr(iField) = sf.CellValue(iField, iShape)
+            For iShape As Integer = 0 To importTPS.NumShapes - 1
+                dr = tb.NewRow()
+                For iField As Integer = 0 To importTPS.NumFields - 1
+                    dr(iField) = importTPS.CellValue(iField, iShape)
                 Next iField
                 tb.Rows.Add(dr)
             Next iShape

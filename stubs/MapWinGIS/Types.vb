@@ -18,15 +18,9 @@ Namespace MapWinGIS
         cmPan
     End Enum
 
-    Public Interface IField
-        Property Name As String
-        Property Type As FieldType
-    End Interface
-
     Public Class Field
-        Implements IField
-        Public Property Name As String Implements IField.Name
-        Public Property Type As FieldType Implements IField.Type
+        Public Property Name As String
+        Public Property Type As FieldType
         ' Character width in the .dbf, for string fields.
         Friend Width As Integer
     End Class
