@@ -16,7 +16,7 @@ Public Class Form1
 
             Dim nbEntities As Long = 0
             Dim ligne As String
-            Dim D As Integer
+            Dim posUpper As Integer
             Dim nbImages As Long
 
             Dim nbVar As Long
@@ -39,7 +39,7 @@ Public Class Form1
             Dim i1 As Long
 
             Dim i2 As Long
-            Dim i3 As Integer
+            Dim maxIdLength As Integer
             Dim i4 As Long
             Dim index2 As Long
 
@@ -49,12 +49,12 @@ Public Class Form1
             ' compte le nombre de variables
             Do Until s1.EndOfStream
                 ligne = s1.ReadLine()
-                D = ligne.IndexOf("VARIABLES=")
-                Dim D2 As Integer = ligne.IndexOf("variables=")
+                posUpper = ligne.IndexOf("VARIABLES=")
+                Dim posLower As Integer = ligne.IndexOf("variables=")
                 ' IndexOf = 0 means the line starts with the keyword, and only the all-upper and
                 ' all-lower spellings match. The count is taken from the first VARIABLES line
                 ' only, e.g. "VARIABLES=A=1,B=2" gives 2.
-                If D = 0 Or D2 = 0 Then
+                If posUpper = 0 Or posLower = 0 Then
                     nbVar = Split(Strings.Right(ligne, Len(ligne) - 10), ",").Length()
                     Exit Do
                 End If
@@ -67,9 +67,9 @@ Public Class Form1
                 ligne = s2.ReadLine()
                 nbEntities = nbEntities + 1
                 'compte a chaque ligne
-                D = ligne.IndexOf("LM=")
-                Dim D2 As Integer = ligne.IndexOf("lm=")
-                If D = 0 Or D2 = 0 Then
+                posUpper = ligne.IndexOf("LM=")
+                Dim posLower As Integer = ligne.IndexOf("lm=")
+                If posUpper = 0 Or posLower = 0 Then
                     nbImages = nbImages + 1
                 End If
             Loop
@@ -133,7 +133,7 @@ Public Class Form1
             index = 0
             Dim strID As String
             Dim s5 As StreamReader
-            Dim val2 As Integer
+            Dim intID As Integer
             Dim strIDnew As String
             Dim s6 As StreamReader
 
@@ -148,9 +148,9 @@ Public Class Form1
                 If ligne.IndexOf("ID=") = 0 Or ligne.IndexOf("id=") = 0 Then
                     strIDnew = Strings.Right(ligne, Len(ligne) - 3)
                     If IsNumeric(strIDnew) = True Then
-                        val2 = Integer.Parse(strIDnew)
+                        intID = Integer.Parse(strIDnew)
                         For ip = 0 To nbpoints - 1
-                            ID(index) = val2
+                            ID(index) = intID
                             index = index + 1
                         Next
                     Else
@@ -180,7 +180,7 @@ Public Class Form1
 
             ' pour remplir la dernière colonne
             i2 = 0
-            i3 = 0
+            maxIdLength = 0
             If IdTexte = True Then
                 Dim s8 As New StreamReader(path)
                 Do Until s8.EndOfStream
@@ -189,8 +189,8 @@ Public Class Form1
                         strID = Strings.Right(ligne, Len(ligne) - 3)
                         length = strID.Length
                         ' The longest text ID sets the width of the IDtps field.
-                        If length > i3 Then 'longueur max des id pour dimensionner la colonne
-                            i3 = length
+                        If length > maxIdLength Then 'longueur max des id pour dimensionner la colonne
+                            maxIdLength = length
                         End If
                         For i4 = 0 To nbpoints - 1
                             idstrings(i2) = strID
@@ -238,7 +238,7 @@ Public Class Form1
 
 
             If IdTexte = True Then ' Entre dans cette boucle si les id sont des textes
-                importTPS.EditAddField("IDtps", FieldType.STRING_FIELD, 0, i3)
+                importTPS.EditAddField("IDtps", FieldType.STRING_FIELD, 0, maxIdLength)
             End If
 
             If VarTab = True Then ' si le tableau variable existe pour le fichier choisi
@@ -281,10 +281,9 @@ Public Class Form1
                         tabVarvaluestr = tabVarValue(sh, k) 'cur => string
                         If Not tabVarvaluestr Is Nothing Then
                             ' This keeps the text after the first "=", e.g. "AGE=12": IndexOf
-                            ' gives 2, so val4 = 6 - 3 = 3... the last 3 characters are "=12"
-                            ' minus the sign, giving "12".
-                            Dim val4 As Integer = tabVarvaluestr.Length - (tabVarvaluestr.IndexOf("=") + 1)
-                            tabVarvaluestr = Strings.Right(tabVarvaluestr, val4)
+                            ' gives 3, so valueLength = 6 - 4 = 2 and the last 2 characters are "12".
+                            Dim valueLength As Integer = tabVarvaluestr.Length - (tabVarvaluestr.IndexOf("=") + 1)
+                            tabVarvaluestr = Strings.Right(tabVarvaluestr, valueLength)
                             importTPS.EditCellValue(a, sh, tabVarvaluestr)
                         End If
                         a = a + 1
